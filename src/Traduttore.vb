@@ -24,7 +24,7 @@ Public Class Traduttore
 
     Private Dicciona As CercaTrova
     Public Sub CaricaDizionario(ByVal NomeDizionario As String)
-        Dim TestoDecriptato As String = Decripta(NomeDizionario, "") 'Testo Decriptato come Stringa
+        Dim TestoDecriptato As String = Decripta(NomeDizionario, "Dizionar") 'Testo Decriptato come Stringa
         TestoDecriptato = TestoDecriptato.Replace(vbTab, vbLf) 'Sostituisce tutti i Vbtab con i VbLf(Newline)
         Dim LineeSplit() As String = TestoDecriptato.Split(Chr(10)) 'Crea una lista con tutte le linee dentro
         ReDim DizioCercaParola(CInt(LineeSplit.Length / 2 - 1)) 'Questa inizializza l'array dizioCercaparola 
