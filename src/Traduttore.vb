@@ -82,7 +82,7 @@ Public Class Traduttore
             Dim CompSoundex As String
             Dim I As Integer
             WordSoundex = Sound(Word, 4)
-            For I = 0 To DizioCercaParola.GetUpperBound(0) - 1
+            For I = 0 To DizioCercaParola.GetUpperBound(0)
 
                 CompSoundex = Sound(DizioCercaParola(I), 4)
                 If CompSoundex = WordSoundex Then

@@ -1,19 +1,26 @@
 Public Class StartTests
 
     <Fact>
-    Public Sub StartListsDictionariesSortedAndWritesWelcomePage()
-        Dim Finestra As New FreeTranslator.Form1
+    Public Sub StartListsDictionariesSortedWritesWelcomePageAndExitCloses()
+        Dim Finestra As New Form1
         Finestra.Show()
         Assert.Equal(New Object() {"English-French (basic)", "English-Italian", "Italian-English"}, Finestra.DictionaryComboBox.Items.Cast(Of Object).ToArray())
         Assert.Contains("<h3>FreeTranslator</h3>", IO.File.ReadAllText("Result.htm"))
         Assert.Equal("FreeTranslator by Luca Bianchi", Finestra.UpdateLinkLabel.Text)
-        Finestra.Close()
+        Dim Chiusura As Boolean = False
+        AddHandler Finestra.FormClosing, Sub(Mittente, Evento)
+                                             Chiusura = True
+                                             Evento.Cancel = True
+                                         End Sub
+        Finestra.ExitMenuItem.PerformClick()
+        Assert.True(Chiusura)
+        Finestra.Hide()
     End Sub
 
     <Fact>
     Public Sub SortStringsKeepsTheEmptyFirstSlotFirst()
         Dim Nomi() As String = {Nothing, "b", "c", "a"}
-        FreeTranslator.Bootstrap.SortStrings(Nomi)
+        Bootstrap.SortStrings(Nomi)
         Assert.Equal(New String() {Nothing, "a", "b", "c"}, Nomi)
     End Sub
 
