@@ -22,7 +22,7 @@ Public Class LexiconStandIn
     ''' <summary>Port 0 takes a free port; Porta tells which.</summary>
     Public Sub New(ByVal Porta As Integer, ByVal UltimaVersione As String, ByVal Credito As String, ByVal Collegamento As String)
         Versione = If(Credito Is Nothing, UltimaVersione, UltimaVersione & "#" & Credito & "#" & Collegamento)
-        For Each Riga As String In File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "words.txt"))
+        For Each Riga As String In File.ReadAllLines(Path.Combine(Path.GetDirectoryName(GetType(LexiconStandIn).Assembly.Location), "words.txt"))
             Dim Campi() As String = Riga.Split(ControlChars.Tab)
             If Campi.Length = 2 Then Parole(Campi(0)) = Campi(1)
         Next

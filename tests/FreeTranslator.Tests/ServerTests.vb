@@ -19,28 +19,26 @@ Public Class ServerTests
         End Try
     End Sub
 
+    ' Starts a window of its own with the stand-in answering the update check; gives its label.
+    Private Shared Function AvvioCon(ByVal Versione As String, ByVal Credito As String, ByVal Collegamento As String) As LinkLabel
+        Dim Finestra As New Form1
+        ConStandIn(Versione, Credito, Collegamento, AddressOf Finestra.Show)
+        Finestra.Hide()
+        Return Finestra.UpdateLinkLabel
+    End Function
+
     <Fact>
     Public Sub NewerVersionOnTheServerOffersTheUpgrade()
-        ConStandIn("9.9.9", Nothing, Nothing,
-                   Sub()
-                       Dim Finestra As New Form1
-                       Finestra.Show()
-                       Assert.Equal("A New Version is available. Upgrade Now!", Finestra.UpdateLinkLabel.Text)
-                       Assert.Equal("http://www.lexicon-home.example", Finestra.UpdateLinkLabel.Tag)
-                       Finestra.Hide()
-                   End Sub)
+        Dim Etichetta As LinkLabel = AvvioCon("9.9.9", Nothing, Nothing)
+        Assert.Equal("A New Version is available. Upgrade Now!", Etichetta.Text)
+        Assert.Equal("http://www.lexicon-home.example", Etichetta.Tag)
     End Sub
 
     <Fact>
     Public Sub OwnVersionOnTheServerShowsItsCredit()
-        ConStandIn(Application.ProductVersion.Substring(0, 5), "Dictionaries by Lexicon", "http://www.lexicon-home.example/dizionari",
-                   Sub()
-                       Dim Finestra As New Form1
-                       Finestra.Show()
-                       Assert.Equal("Dictionaries by Lexicon", Finestra.UpdateLinkLabel.Text)
-                       Assert.Equal("http://www.lexicon-home.example/dizionari", Finestra.UpdateLinkLabel.Tag)
-                       Finestra.Hide()
-                   End Sub)
+        Dim Etichetta As LinkLabel = AvvioCon(Application.ProductVersion.Substring(0, 5), "Dictionaries by Lexicon", "http://www.lexicon-home.example/dizionari")
+        Assert.Equal("Dictionaries by Lexicon", Etichetta.Text)
+        Assert.Equal("http://www.lexicon-home.example/dizionari", Etichetta.Tag)
     End Sub
 
     <Fact>
