@@ -26,7 +26,7 @@ Module Bootstrap
 
         While sorted
             sorted = False
-            For i = 0 To count - done - 1
+            For i = lowerBound To lowerBound + count - done - 1
                 If anArray(i) > anArray(i + 1) Then
                     sorted = SwapStrings(anArray(i), anArray(i + 1))
                 End If

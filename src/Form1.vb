@@ -142,7 +142,7 @@ Public Class Form1
                         Risultato = Risultato(0).Split(",")
                         Risultato(0) = "<a href='Result.htm?" & Risultato(0) & "'>" & Risultato(0) & "</a>"
                         For j As Integer = 1 To Risultato.GetUpperBound(0) Step 1
-                            Risultato(j).Trim(" ")
+                            Risultato(j) = Risultato(j).Trim(" ")
                             Risultato(0) = Risultato(0) & ", " & "<a href='Result.htm?" & Risultato(j) & "'>" & Risultato(j) & "</a>"
                         Next
 
@@ -164,6 +164,7 @@ Public Class Form1
             ElseIf DictionaryComboBox.Text = "Select Dictionary" Then
                 MessageBox.Show("Please select a dictionary first.")
             Else
+                Traduci.CaricaDizionario("dizionari\" & DictionaryComboBox.SelectedItem)
                 Risultato(0) = Traduci.Traduci(SearchTextBox.Text)
                 Soundex = Traduci.Soundex(SearchTextBox.Text)
 
@@ -171,7 +172,7 @@ Public Class Form1
                     Risultato = Risultato(0).Split(",")
                     Risultato(0) = "<a href='Result.htm?" & Risultato(0) & "'>" & Risultato(0) & "</a>"
                     For j As Integer = 1 To Risultato.GetUpperBound(0) Step 1
-                        Risultato(j).Trim(" ")
+                        Risultato(j) = Risultato(j).Trim(" ")
                         Risultato(0) = Risultato(0) & ", " & "<a href='Result.htm?" & Risultato(j) & "'>" & Risultato(j) & "</a>"
                     Next
 
@@ -185,7 +186,7 @@ Public Class Form1
                             Dim Simili() As String = Soundex.Split(",")
                             Soundex = "<a href='Result.htm?" & Simili(0) & "'>" & Simili(0) & "</a>"
                             For j As Integer = 1 To Simili.GetUpperBound(0) Step 1
-                                Simili(j).Trim(" ")
+                                Simili(j) = Simili(j).Trim(" ")
                                 Soundex = Soundex & ", " & "<a href='Result.htm?" & Simili(j) & "'>" & Simili(j) & "</a>"
                             Next
                             Directory = Directory & "Similar words: " & Soundex & "<hr>" & System.Environment.NewLine
@@ -197,7 +198,7 @@ Public Class Form1
                             Dim Simili() As String = Soundex.Split(",")
                             Soundex = "<a href='Result.htm?" & Simili(0) & "'>" & Simili(0) & "</a>"
                             For j As Integer = 1 To Simili.GetUpperBound(0) Step 1
-                                Simili(j).Trim(" ")
+                                Simili(j) = Simili(j).Trim(" ")
                                 Soundex = Soundex & ", " & "<a href='Result.htm?" & Simili(j) & "'>" & Simili(j) & "</a>"
                             Next
                             Directory = Directory & "Similar words: " & Soundex & "<hr>" & System.Environment.NewLine
@@ -214,7 +215,7 @@ Public Class Form1
                     Dim Simili() As String = Soundex.Split(",")
                     Soundex = "<a href='Result.htm?" & Simili(0) & "'>" & Simili(0) & "</a>"
                     For j As Integer = 1 To Simili.GetUpperBound(0) Step 1
-                        Simili(j).Trim(" ")
+                        Simili(j) = Simili(j).Trim(" ")
                         Soundex = Soundex & ", " & "<a href='Result.htm?" & Simili(j) & "'>" & Simili(j) & "</a>"
                     Next
                     Directory = Directory & "Similar words: " & Soundex & "<hr>" & System.Environment.NewLine
@@ -307,7 +308,7 @@ Public Class Form1
                 Dim Simili() As String = Soundex.Split(",")
                 Soundex = "<a href='Result.htm?" & Simili(0) & "'>" & Simili(0) & "</a>"
                 For j As Integer = 1 To Simili.GetUpperBound(0) Step 1
-                    Simili(j).Trim(" ")
+                    Simili(j) = Simili(j).Trim(" ")
                     Soundex = Soundex & ", " & "<a href='Result.htm?" & Simili(j) & "'>" & Simili(j) & "</a>"
                 Next
                 Dim Bandiere() As String

@@ -32,7 +32,7 @@ Module Inizio
         ' stops.
         While blnSwaps
             blnSwaps = False
-            For intInnerIndex = 0 To intCountItems - intOuterIndex - 1
+            For intInnerIndex = intLoIndex To intLoIndex + intCountItems - intOuterIndex - 1
                 If a(intInnerIndex) > a(intInnerIndex + 1) Then
                     blnSwaps = swap(a(intInnerIndex), a(intInnerIndex + 1))
                 End If

@@ -42,7 +42,7 @@ Public Class Opzioni
         Next
     End Sub
 
-    Private Sub DictionaryList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DictionaryList.SelectedIndexChanged
+    Private Sub DictionaryList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DictionaryList.SelectedIndexChanged, DictionaryList.KeyUp, DictionaryList.MouseUp
         Dim I As Integer
         Dim Preferiti As String
         For I = 0 To DictionaryList.Items.Count - 1

@@ -139,6 +139,7 @@ Public Class Traduttore
                         SoundP.Append(CurrCode)
                     End If
                 End If
+                Miniim = CurrCode
 
                 If SoundP.Length = Length Then Exit For
             Next

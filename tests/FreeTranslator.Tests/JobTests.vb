@@ -51,11 +51,18 @@ Public Class JobTests
             Finestra.SearchTextBox.Text = "casa"
             Finestra.TranslateButton.PerformClick()
             Assert.Contains("casa: </b><font color=blue> <a href='Result.htm?house'>house</a>, <a href='Result.htm?home'>home</a></font><br><br>" & Environment.NewLine &
-                            "Similar words: <a href='Result.htm?casa'>casa</a>, <a href='Result.htm? cosa'> cosa</a><hr>", Risultato())
+                            "Similar words: <a href='Result.htm?casa'>casa</a>, <a href='Result.htm?cosa'>cosa</a><hr>", Risultato())
 
             Finestra.SearchTextBox.Text = "cesa"
             Finestra.TranslateButton.PerformClick()
             Assert.Contains("No words found.<br><br>Similar words: <a href='Result.htm?casa'>casa</a>", Risultato())
+
+            Finestra.FavouriteCheckBox.Checked = True
+            Finestra.TranslateButton.PerformClick()
+            Finestra.FavouriteCheckBox.Checked = False
+            Finestra.SearchTextBox.Text = "casa"
+            Finestra.TranslateButton.PerformClick()
+            Assert.Contains("<b>Italian-English<br>" & Environment.NewLine & "casa: </b><font color=blue> <a href='Result.htm?house'>house</a>", Risultato())
         Finally
             Finestra.FavouriteCheckBox.Checked = True
         End Try
@@ -74,7 +81,7 @@ Public Class JobTests
         Finestra.SearchTextBox.Text = "hause"
         Clicca(Finestra, Collegamento("MultipleSoundex"))
         Dim Pagina As String = Risultato()
-        Assert.Contains("<b>English-Italian<br>" & Environment.NewLine & "Similar words: </b><a href='Result.htm?hose'>hose</a>, <a href='Result.htm? house'> house</a>", Pagina)
+        Assert.Contains("<b>English-Italian<br>" & Environment.NewLine & "Similar words: </b><a href='Result.htm?hose'>hose</a>, <a href='Result.htm?house'>house</a>", Pagina)
         Assert.Contains("<b>English-French (basic)<br>" & Environment.NewLine & "Similar words: </b><a href='Result.htm?hose'>hose</a>", Pagina)
     End Sub
 
@@ -92,6 +99,10 @@ Public Class JobTests
             Scelta.DictionaryList.SetItemChecked(0, False)
             Scelta.DictionaryList.SelectedIndex = 0
             Assert.Equal("English-Italian#Italian-English", IO.File.ReadAllText("Preferiti.ini"))
+            Solleva(Scelta.DictionaryList, "OnKeyDown", New KeyEventArgs(Keys.Space))
+            Solleva(Scelta.DictionaryList, "OnKeyPress", New KeyPressEventArgs(" "c))
+            Solleva(Scelta.DictionaryList, "OnKeyUp", New KeyEventArgs(Keys.Space))
+            Assert.Equal("English-French (basic)#English-Italian#Italian-English", IO.File.ReadAllText("Preferiti.ini"))
         Finally
             Scelta.Close()
             IO.File.WriteAllText("Preferiti.ini", Salvati)

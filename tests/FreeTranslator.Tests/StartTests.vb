@@ -18,10 +18,16 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub SortStringsKeepsTheEmptyFirstSlotFirst()
+    Public Sub SortStringsKeepsTheEmptyFirstSlotFirstAndSortRangeSortsOnlyItsRange()
         Dim Nomi() As String = {Nothing, "b", "c", "a"}
         Bootstrap.SortStrings(Nomi)
         Assert.Equal(New String() {Nothing, "a", "b", "c"}, Nomi)
+        Dim Parte() As String = {"d", "c", "b", "a"}
+        Bootstrap.SortRange(Parte, 1, 3)
+        Assert.Equal(New String() {"d", "a", "b", "c"}, Parte)
+        Parte = New String() {"d", "c", "b", "a"}
+        Inizio.bubbleSortTot(Parte, 1, 3)
+        Assert.Equal(New String() {"d", "a", "b", "c"}, Parte)
     End Sub
 
 End Class
