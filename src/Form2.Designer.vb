@@ -28,7 +28,7 @@ Partial Public Class Form2
         'InputTextBox
         '
         Me.InputTextBox.Location = New System.Drawing.Point(6, 4)
-        Me.InputTextBox.Name = "TextBox1"
+        Me.InputTextBox.Name = "InputTextBox"
         Me.InputTextBox.Size = New System.Drawing.Size(136, 20)
         Me.InputTextBox.TabIndex = 0
         Me.InputTextBox.Text = ""

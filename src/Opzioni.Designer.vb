@@ -28,14 +28,14 @@ Partial Public Class Opzioni
         '
         Me.DictionaryList.CheckOnClick = True
         Me.DictionaryList.Location = New System.Drawing.Point(8, 24)
-        Me.DictionaryList.Name = "ListaDic"
+        Me.DictionaryList.Name = "DictionaryList"
         Me.DictionaryList.Size = New System.Drawing.Size(328, 139)
         Me.DictionaryList.TabIndex = 0
         '
         'FavouritesLabel
         '
         Me.FavouritesLabel.Location = New System.Drawing.Point(8, 8)
-        Me.FavouritesLabel.Name = "Label1"
+        Me.FavouritesLabel.Name = "FavouritesLabel"
         Me.FavouritesLabel.Size = New System.Drawing.Size(328, 16)
         Me.FavouritesLabel.TabIndex = 1
         Me.FavouritesLabel.Text = "Favourite Dictionaries List:"
