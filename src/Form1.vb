@@ -19,7 +19,7 @@ Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Files() As String  'Array per immagazzinare i nomi dei files relativi ai dizionari
 
-        Dim Versione As Boolean = ControllaUpdate(Application.ProductVersion.Substring(0, 5))
+        Dim Collegato As Boolean = ControllaUpdate(Application.ProductVersion.Substring(0, 5))
         'Gestione Dizionari Preferiti
         FavouriteDictionaries = True
 
@@ -39,7 +39,7 @@ Public Class Form1
 
         ' Gestione Risultati
         Dim InitText As String
-        If Versione = False Then
+        If Collegato = False Then
             Dim w As New IO.StreamWriter("Result.htm", False, New System.Text.UTF8Encoding)
             InitText = "<html><meta http-equiv='content-type' content='text/html; charset=UTF-8'><body bgcolor='#FFF4BF' background='world.jpg'>"
             'Messaggio di testo principale
@@ -55,22 +55,22 @@ Public Class Form1
 
     Function ControllaUpdate(ByVal Versione As String) As Boolean
         Try
-            Dim oneq As System.Net.HttpWebRequest
-            Dim oneres As System.Net.HttpWebResponse
-            Dim streamreader As IO.StreamReader
+            Dim Richiesta As System.Net.HttpWebRequest
+            Dim Risposta As System.Net.HttpWebResponse
+            Dim Lettore As IO.StreamReader
             Dim str As String
 
             'Effettura la richiesta al sito
-            oneq = System.Net.WebRequest.Create("http://www.lexicon-home.example/UpdateTranslator.asp")
-            oneres = oneq.GetResponse()
+            Richiesta = System.Net.WebRequest.Create("http://www.lexicon-home.example/UpdateTranslator.asp")
+            Risposta = Richiesta.GetResponse()
 
             'Stream di lettura della pagina
-            Dim sobj As IO.Stream
-            sobj = oneres.GetResponseStream()
-            streamreader = New IO.StreamReader(sobj)
+            Dim Flusso As IO.Stream
+            Flusso = Risposta.GetResponseStream()
+            Lettore = New IO.StreamReader(Flusso)
 
             'Inserisce tutto nella stringa denominata str
-            str = streamreader.ReadToEnd()
+            str = Lettore.ReadToEnd()
             If Len(str) <= 5 Then
                 'Da credito
                 str = str & "#FreeTranslator by Luca Bianchi#http://www.lexicon-home.example"
@@ -86,7 +86,7 @@ Public Class Form1
                 UpdateLinkLabel.Tag = str.Split("#")(2)
             End If
 
-            streamreader.Close()
+            Lettore.Close()
 
             Return True
         Catch ex As Exception
@@ -114,15 +114,15 @@ Public Class Form1
 
     Public Sub AvviaTraduzione()
         'Variabili da utilizzare come "ponte" tra classe e form
-        Dim Directory As String
+        Dim Pagina As String
         Dim i As Integer
         Dim Risultato(0) As String 'Variabile per immagazzinare risultato traduzione con la funzione Traduci
         Dim Bandiere() As String
         Dim Soundex As String
         Dim FoundTranslation As Boolean
 
-        Directory = "<html><meta http-equiv='content-type' content='text/html; charset=UTF-8'><body bgcolor='#FFF4BF' background='world.jpg' alink=blue vlink=blue>"
-        Directory = Directory & "<div align=right><a href='help-me.htm'><font size=2>Help Me</font></a></div><h3>Results:</h3>"
+        Pagina = "<html><meta http-equiv='content-type' content='text/html; charset=UTF-8'><body bgcolor='#FFF4BF' background='world.jpg' alink=blue vlink=blue>"
+        Pagina = Pagina & "<div align=right><a href='help-me.htm'><font size=2>Help Me</font></a></div><h3>Results:</h3>"
         FoundTranslation = False
 
         If SearchTextBox.Text.IndexOf("about:") = -1 Then
@@ -151,10 +151,10 @@ Public Class Form1
 
                         If Bandiere.GetUpperBound(0) = 1 Then
                             If Bandiere(1).IndexOf("(") > 0 Then Bandiere(1) = Bandiere(1).Remove(Bandiere(1).IndexOf("(") - 1, Bandiere(1).Length + 1 - Bandiere(1).IndexOf("("))
-                            Directory = Directory & "<img src='flags\" + Bandiere(0) + ".gif' height='18' width='27' align='middle'> - <img src='flags\" & Bandiere(1) + ".gif' height='18' width='27' align='middle'> <b>" & Dizionari(i) & "<br>" & System.Environment.NewLine & SearchTextBox.Text & ": </b><font color=blue> " & Risultato(0) & "</font><hr>" & System.Environment.NewLine
+                            Pagina = Pagina & "<img src='flags\" + Bandiere(0) + ".gif' height='18' width='27' align='middle'> - <img src='flags\" & Bandiere(1) + ".gif' height='18' width='27' align='middle'> <b>" & Dizionari(i) & "<br>" & System.Environment.NewLine & SearchTextBox.Text & ": </b><font color=blue> " & Risultato(0) & "</font><hr>" & System.Environment.NewLine
                             FoundTranslation = True
                         Else
-                            Directory = Directory & "<img src='flags\" + Bandiere(0) + ".gif' height='18' width='27' align='middle'>" & "<b>" & Dizionari(i) & "<br>" & System.Environment.NewLine & SearchTextBox.Text & ": </b><font color=blue> " & Risultato(0) & "</font><hr>" & System.Environment.NewLine
+                            Pagina = Pagina & "<img src='flags\" + Bandiere(0) + ".gif' height='18' width='27' align='middle'>" & "<b>" & Dizionari(i) & "<br>" & System.Environment.NewLine & SearchTextBox.Text & ": </b><font color=blue> " & Risultato(0) & "</font><hr>" & System.Environment.NewLine
                             FoundTranslation = True
                         End If
 
@@ -180,7 +180,7 @@ Public Class Form1
                     If Bandiere(0).IndexOf("(") > 0 Then Bandiere(0) = Bandiere(0).Remove(Bandiere(0).IndexOf("(") - 1, Bandiere(0).Length - Bandiere(0).IndexOf("(") + 1)
                     If Bandiere.GetUpperBound(0) = 1 Then
                         If Bandiere(1).IndexOf("(") > 0 Then Bandiere(1) = Bandiere(1).Remove(Bandiere(1).IndexOf("(") - 1, Bandiere(1).Length - Bandiere(1).IndexOf("(") + 1)
-                        Directory = Directory & "<img src='flags\" + Bandiere(0) + ".gif' height='18' width='27' align='middle'>" & " - " & "<img src='flags\" + Bandiere(1) + ".gif' height='18' width='27' align='middle'> " & "<b>" & DictionaryComboBox.SelectedItem & "<br>" & System.Environment.NewLine & SearchTextBox.Text & ": " & "</b><font color=blue> " & Risultato(0) & "</font><br><br>" & System.Environment.NewLine
+                        Pagina = Pagina & "<img src='flags\" + Bandiere(0) + ".gif' height='18' width='27' align='middle'>" & " - " & "<img src='flags\" + Bandiere(1) + ".gif' height='18' width='27' align='middle'> " & "<b>" & DictionaryComboBox.SelectedItem & "<br>" & System.Environment.NewLine & SearchTextBox.Text & ": " & "</b><font color=blue> " & Risultato(0) & "</font><br><br>" & System.Environment.NewLine
                         FoundTranslation = True
                         If Soundex <> Nothing Then
                             Dim Simili() As String = Soundex.Split(",")
@@ -189,10 +189,10 @@ Public Class Form1
                                 Simili(j) = Simili(j).Trim(" ")
                                 Soundex = Soundex & ", " & "<a href='Result.htm?" & Simili(j) & "'>" & Simili(j) & "</a>"
                             Next
-                            Directory = Directory & "Similar words: " & Soundex & "<hr>" & System.Environment.NewLine
+                            Pagina = Pagina & "Similar words: " & Soundex & "<hr>" & System.Environment.NewLine
                         End If
                     Else
-                        Directory = Directory & "<img src='flags\" + Bandiere(0) + ".gif' height='18' width='27' align='middle'>" & "<b>" & DictionaryComboBox.SelectedItem & "<br>" & System.Environment.NewLine & SearchTextBox.Text & ": " & "</b><font color=blue> " & Risultato(0) & "</font><br><br>" & System.Environment.NewLine
+                        Pagina = Pagina & "<img src='flags\" + Bandiere(0) + ".gif' height='18' width='27' align='middle'>" & "<b>" & DictionaryComboBox.SelectedItem & "<br>" & System.Environment.NewLine & SearchTextBox.Text & ": " & "</b><font color=blue> " & Risultato(0) & "</font><br><br>" & System.Environment.NewLine
                         FoundTranslation = True
                         If Soundex <> Nothing Then
                             Dim Simili() As String = Soundex.Split(",")
@@ -201,16 +201,16 @@ Public Class Form1
                                 Simili(j) = Simili(j).Trim(" ")
                                 Soundex = Soundex & ", " & "<a href='Result.htm?" & Simili(j) & "'>" & Simili(j) & "</a>"
                             Next
-                            Directory = Directory & "Similar words: " & Soundex & "<hr>" & System.Environment.NewLine
+                            Pagina = Pagina & "Similar words: " & Soundex & "<hr>" & System.Environment.NewLine
                         End If
                     End If
                 End If
             End If
 
             If FoundTranslation = False And FavouriteDictionaries = True Then
-                Directory = "<html><meta http-equiv='content-type' content='text/html; charset=UTF-8'><body bgcolor='#FFF4BF' background='world.jpg'>" & Risultato(0) & "<br><br>"
+                Pagina = "<html><meta http-equiv='content-type' content='text/html; charset=UTF-8'><body bgcolor='#FFF4BF' background='world.jpg'>" & Risultato(0) & "<br><br>"
             ElseIf FoundTranslation = False And FavouriteDictionaries = False Then
-                Directory = "<html><meta http-equiv='content-type' content='text/html; charset=UTF-8'><body bgcolor='#FFF4BF' background='world.jpg'>" & Risultato(0) & "<br><br>"
+                Pagina = "<html><meta http-equiv='content-type' content='text/html; charset=UTF-8'><body bgcolor='#FFF4BF' background='world.jpg'>" & Risultato(0) & "<br><br>"
                 If Soundex <> Nothing Then
                     Dim Simili() As String = Soundex.Split(",")
                     Soundex = "<a href='Result.htm?" & Simili(0) & "'>" & Simili(0) & "</a>"
@@ -218,36 +218,36 @@ Public Class Form1
                         Simili(j) = Simili(j).Trim(" ")
                         Soundex = Soundex & ", " & "<a href='Result.htm?" & Simili(j) & "'>" & Simili(j) & "</a>"
                     Next
-                    Directory = Directory & "Similar words: " & Soundex & "<hr>" & System.Environment.NewLine
+                    Pagina = Pagina & "Similar words: " & Soundex & "<hr>" & System.Environment.NewLine
                 End If
             End If
 
-            If FavouriteDictionaries Then Directory = Directory & "You can try the <b><a href='Result.htm?MultipleSoundex'>Soundex</a></b> option.<br><br>" + vbNewLine
-            Directory = Directory & "<a href='http://www.dict.org/bin/Dict?Form=Dict1&Query=" & SearchTextBox.Text & "&Strategy=*&Database=trans'>More Results (dict.org)</a><br>" + vbNewLine
+            If FavouriteDictionaries Then Pagina = Pagina & "You can try the <b><a href='Result.htm?MultipleSoundex'>Soundex</a></b> option.<br><br>" + vbNewLine
+            Pagina = Pagina & "<a href='http://www.dict.org/bin/Dict?Form=Dict1&Query=" & SearchTextBox.Text & "&Strategy=*&Database=trans'>More Results (dict.org)</a><br>" + vbNewLine
 
-            Directory = Directory & "<br><center>" & vbNewLine
-            Directory = Directory & "<iframe src='http://www.lexicon-home.example/iframe_antivirus_security.htm' width=234 height=60 frameborder=0 scrolling=no>" & vbNewLine
-            Directory = Directory & "</iframe>" + vbNewLine
-            Directory = Directory & "<br><font size=2><a href='http://www.lexicon-home.example' target='miosito'>Provided by Luca Bianchi</a></font></center><br><br>" & vbNewLine
+            Pagina = Pagina & "<br><center>" & vbNewLine
+            Pagina = Pagina & "<iframe src='http://www.lexicon-home.example/iframe_antivirus_security.htm' width=234 height=60 frameborder=0 scrolling=no>" & vbNewLine
+            Pagina = Pagina & "</iframe>" + vbNewLine
+            Pagina = Pagina & "<br><font size=2><a href='http://www.lexicon-home.example' target='miosito'>Provided by Luca Bianchi</a></font></center><br><br>" & vbNewLine
 
             'Scrittura file e caricamento risultati nel form ResultBrowser (WebBrowser)
             Dim t As New System.Text.UTF8Encoding
             Dim w As New IO.StreamWriter("Result.htm", False, t)
-            w.Write(Directory)
+            w.Write(Pagina)
             w.Close()
             ResultBrowser.Navigate("file://" + Application.StartupPath + "\Result.htm")
         End If
     End Sub
 
     Public Function DictOrg(ByVal Url As String) As String
-        Dim oneq As System.Net.HttpWebRequest = System.Net.WebRequest.Create(Url)
+        Dim Richiesta As System.Net.HttpWebRequest = System.Net.WebRequest.Create(Url)
 
         Try
-            Dim oneres As System.Net.HttpWebResponse = oneq.GetResponse()
-            Dim sobj As IO.Stream = oneres.GetResponseStream()
-            Dim oread As New IO.StreamReader(sobj)
-            Dim str As String = oread.ReadToEnd()
-            oread.Close()
+            Dim Risposta As System.Net.HttpWebResponse = Richiesta.GetResponse()
+            Dim Flusso As IO.Stream = Risposta.GetResponseStream()
+            Dim Lettore As New IO.StreamReader(Flusso)
+            Dim str As String = Lettore.ReadToEnd()
+            Lettore.Close()
 
             Dim a As Integer = str.IndexOf("<hr>")
             str = str.Remove(0, a)
@@ -297,8 +297,8 @@ Public Class Form1
         o.Close()
 
         Dim Dizionari As String() = str.Split("#")
-        Dim Directory As String = "<html><meta http-equiv='content-type' content='text/html; charset=UTF-8'><body bgcolor='#FFF4BF' background='world.jpg' alink=blue vlink=blue>"
-        Directory = Directory & "<div align=right><a href='help-me.htm'><font size=2>Help Me</font></a></div><h3>Results:</h3>"
+        Dim Pagina As String = "<html><meta http-equiv='content-type' content='text/html; charset=UTF-8'><body bgcolor='#FFF4BF' background='world.jpg' alink=blue vlink=blue>"
+        Pagina = Pagina & "<div align=right><a href='help-me.htm'><font size=2>Help Me</font></a></div><h3>Results:</h3>"
         Dim FoundSoundex As Boolean
 
         For i As Integer = 0 To Dizionari.GetUpperBound(0)
@@ -317,46 +317,46 @@ Public Class Form1
 
                 If Bandiere.GetUpperBound(0) = 1 Then
                     If Bandiere(1).IndexOf("(") > 0 Then Bandiere(1) = Bandiere(1).Remove(Bandiere(1).IndexOf("(") - 1, Bandiere(1).Length + 1 - Bandiere(1).IndexOf("("))
-                    Directory = Directory & "<img src='flags\" + Bandiere(0) + ".gif' height='18' width='27' align='middle'> - <img src='flags\" & Bandiere(1) + ".gif' height='18' width='27' align='middle'> <b>" & Dizionari(i) & "<br>" & System.Environment.NewLine & "Similar words: </b>" & Soundex & " <hr> " & System.Environment.NewLine
+                    Pagina = Pagina & "<img src='flags\" + Bandiere(0) + ".gif' height='18' width='27' align='middle'> - <img src='flags\" & Bandiere(1) + ".gif' height='18' width='27' align='middle'> <b>" & Dizionari(i) & "<br>" & System.Environment.NewLine & "Similar words: </b>" & Soundex & " <hr> " & System.Environment.NewLine
                     FoundSoundex = True
                 Else
-                    Directory = Directory & "<img src='flags\" + Bandiere(0) + ".gif' height='18' width='27' align='middle'>" & "<b>" & Dizionari(i) & "<br>" & System.Environment.NewLine & "Similar words: </b>" & Soundex & "<hr>" & System.Environment.NewLine
+                    Pagina = Pagina & "<img src='flags\" + Bandiere(0) + ".gif' height='18' width='27' align='middle'>" & "<b>" & Dizionari(i) & "<br>" & System.Environment.NewLine & "Similar words: </b>" & Soundex & "<hr>" & System.Environment.NewLine
                     FoundSoundex = True
                 End If
             End If
         Next
-        Directory = Directory & "<a href='http://www.dict.org/bin/Dict?Form=Dict1&Query=" & SearchTextBox.Text & "&Strategy=*&Database=trans'>More Results (dict.org)</a><br><br><center><font size=2><a href='http://www.lexicon-home.example' target='miosito'>Provided by Luca Bianchi</a></font></center><br><br>"
+        Pagina = Pagina & "<a href='http://www.dict.org/bin/Dict?Form=Dict1&Query=" & SearchTextBox.Text & "&Strategy=*&Database=trans'>More Results (dict.org)</a><br><br><center><font size=2><a href='http://www.lexicon-home.example' target='miosito'>Provided by Luca Bianchi</a></font></center><br><br>"
 
         Dim t As New System.Text.UTF8Encoding
         Dim w As New IO.StreamWriter("Result.htm", False, t)
-        w.Write(Directory)
+        w.Write(Pagina)
         w.Close()
         ResultBrowser.Navigate("file://" + Application.StartupPath + "\Result.htm")
     End Sub
 
-    Private Sub ResultBrowser_Gestione(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatingEventArgs) Handles ResultBrowser.Navigating
-        Dim Header As String = Convert.ToString(e.Url)
-        If Header.IndexOf(Chr(1) + Chr(1)) <> -1 Then Header = Header.Split(Chr(1))(0)
+    Private Sub ResultBrowser_Navigating(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatingEventArgs) Handles ResultBrowser.Navigating
+        Dim Url As String = Convert.ToString(e.Url)
+        If Url.IndexOf(Chr(1) + Chr(1)) <> -1 Then Url = Url.Split(Chr(1))(0)
 
-        If (Header.IndexOf("Result.htm%3F") <> -1 = True And Header.IndexOf("MultipleSoundex") = -1) Then
+        If (Url.IndexOf("Result.htm%3F") <> -1 = True And Url.IndexOf("MultipleSoundex") = -1) Then
 
             e.Cancel = True
-            Header = Header.Replace("%20", " ")
-            Header = Header.Remove(0, Header.LastIndexOf("%3F") + 3)
-            Header = Header.Trim
-            SearchTextBox.Text = Header
+            Url = Url.Replace("%20", " ")
+            Url = Url.Remove(0, Url.LastIndexOf("%3F") + 3)
+            Url = Url.Trim
+            SearchTextBox.Text = Url
             AvviaTraduzione()
 
-        ElseIf (Header.IndexOf("dict.org") <> -1 = True) Then
+        ElseIf (Url.IndexOf("dict.org") <> -1 = True) Then
             e.Cancel = True
             Dim t As New System.Text.UTF8Encoding
             Dim w As New IO.StreamWriter("Result.htm", True, t)
-            w.Write(DictOrg(Header).Replace("/bin/Dict", "http://www.dict.org/bin/Dict"))
+            w.Write(DictOrg(Url).Replace("/bin/Dict", "http://www.dict.org/bin/Dict"))
             w.Close()
             ResultBrowser.Navigate("file://" + Application.StartupPath + "\Result.htm" + "#fine")
             ResultBrowser.Refresh()
 
-        ElseIf (Header.IndexOf("MultipleSoundex") <> -1 = True) Then
+        ElseIf (Url.IndexOf("MultipleSoundex") <> -1 = True) Then
             e.Cancel = True
             ResultBrowser.Stop()
             Call MultipleSoundex()
