@@ -109,7 +109,7 @@ Public Class Form1
 
     Private Sub SearchTextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles SearchTextBox.KeyPress
         ' Gestione del pulsante INVIO
-        If e.KeyChar = Chr(13) Then AvviaTraduzione()
+        If e.KeyChar = vbCr Then AvviaTraduzione()
     End Sub
 
     Public Sub AvviaTraduzione()

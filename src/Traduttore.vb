@@ -13,8 +13,8 @@ Public Class Traduttore
         Codifica.IV = Text.Encoding.ASCII.GetBytes(Password)
 
         Dim CampoLettura As New FileStream(NomeFile, FileMode.Open, FileAccess.Read)
-        Dim ArgCriptato As ICryptoTransform = Codifica.CreateDecryptor
-        Dim FlussoCr As CryptoStream = New CryptoStream(CampoLettura, ArgCriptato, CryptoStreamMode.Read)
+        Dim Decrittatore As ICryptoTransform = Codifica.CreateDecryptor
+        Dim FlussoCr As CryptoStream = New CryptoStream(CampoLettura, Decrittatore, CryptoStreamMode.Read)
         Dim Lettore As New StreamReader(FlussoCr)
         Dim TestoDec As String = Lettore.ReadToEnd
         CampoLettura.Close()
@@ -26,7 +26,7 @@ Public Class Traduttore
     Public Sub CaricaDizionario(ByVal NomeDizionario As String)
         Dim TestoDecriptato As String = Decripta(NomeDizionario, "Dizionar") 'Testo Decriptato come Stringa
         TestoDecriptato = TestoDecriptato.Replace(vbTab, vbLf) 'Sostituisce tutti i Vbtab con i VbLf(Newline)
-        Dim LineeSplit() As String = TestoDecriptato.Split(Chr(10)) 'Crea una lista con tutte le linee dentro
+        Dim LineeSplit() As String = TestoDecriptato.Split(vbLf) 'Crea una lista con tutte le linee dentro
         ReDim DizioCercaParola(CInt(LineeSplit.Length / 2 - 1)) 'Questa inizializza l'array dizioCercaparola 
         ReDim DizioTraduz(CInt(LineeSplit.Length / 2 - 1)) 'Questa ridimensiona con lo stesso N° di campi dell'array precedente 'VBTab= Chr(9) = vbTab 
         Dim Conta As Integer = 0
@@ -42,11 +42,11 @@ Public Class Traduttore
     Private DizioTraduz() As String
     Public Function Traduci(ByVal ParolaDaCercare As String) As String
         ParolaDaCercare = ParolaDaCercare.ToLower
-        Dim Paroladatrovare As Long = FastBinarySearch(DizioCercaParola, ParolaDaCercare)
-        If Paroladatrovare = -1 Then
+        Dim Indice As Long = FastBinarySearch(DizioCercaParola, ParolaDaCercare)
+        If Indice = -1 Then
             Return "No words found."
         End If
-        Return (DizioTraduz(CInt(Paroladatrovare)))
+        Return (DizioTraduz(Indice))
     End Function
 
     Public Function FastBinarySearch(ByVal arr As String(), ByVal search As String) As Long
@@ -98,24 +98,24 @@ Public Class Traduttore
 
     Private Function Sound(ByVal Word As String, ByVal Length As Integer) As String
         Dim Codice As String = ""
-        Dim LateralSize As Integer = Word.Length
-        If LateralSize > 1 Then
+        Dim Size As Integer = Word.Length
+        If Size > 1 Then
             Word = Word.ToUpper
             Dim SoundP As System.Text.StringBuilder
             Dim TheNext As Integer
             Dim CurrCode As Integer
-            Dim Miniim As Integer
+            Dim LastCode As Integer
             Dim Massimo As Integer
             Dim wordArray() As Char = Word.ToCharArray
             ' SoundP contains the soundex value of word.
-            Miniim = 0
+            LastCode = 0
             CurrCode = 0
             SoundP = New System.Text.StringBuilder
             SoundP.Length = 0
 
             ' store the first letter of word in SoundP
             SoundP.Append(wordArray(0))
-            Massimo = LateralSize - 1
+            Massimo = Size - 1
             For TheNext = 1 To Massimo
                 Select Case wordArray(TheNext)
                     Case "A", "E", "H", "I", "O", "U", "W", "Y"
@@ -134,19 +134,19 @@ Public Class Traduttore
                         CurrCode = 6
                 End Select
 
-                If CurrCode <> Miniim Then
+                If CurrCode <> LastCode Then
                     If CurrCode <> 0 Then
                         SoundP.Append(CurrCode)
                     End If
                 End If
-                Miniim = CurrCode
+                LastCode = CurrCode
 
                 If SoundP.Length = Length Then Exit For
             Next
 
-            LateralSize = SoundP.Length
+            Size = SoundP.Length
 
-            If LateralSize < Length Then SoundP.Append("0"c, (Length - LateralSize))
+            If Size < Length Then SoundP.Append("0"c, (Length - Size))
             Codice = SoundP.ToString
         End If
         Return Codice
