@@ -11,24 +11,20 @@ Module Bootstrap
     End Sub
 
     Public Sub SortRange(ByVal anArray() As String, ByVal lowIndex As Integer, ByVal highIndex As Integer)
-        Dim lowerBound As Integer
-        Dim upperBound As Integer
         Dim i As Integer
-        Dim sorted As Boolean
+        Dim swapped As Boolean
         Dim count As Integer
         Dim done As Integer
 
-        sorted = True
-        lowerBound = lowIndex
-        upperBound = highIndex
-        count = (upperBound - lowerBound) + 1
+        swapped = True
+        count = (highIndex - lowIndex) + 1
         done = 1
 
-        While sorted
-            sorted = False
-            For i = lowerBound To lowerBound + count - done - 1
+        While swapped
+            swapped = False
+            For i = lowIndex To lowIndex + count - done - 1
                 If anArray(i) > anArray(i + 1) Then
-                    sorted = SwapStrings(anArray(i), anArray(i + 1))
+                    swapped = SwapStrings(anArray(i), anArray(i + 1))
                 End If
             Next
         End While

@@ -20,21 +20,21 @@ Public Class Opzioni
 
         Dim preferiti() As String = LettoreContenuto.Split("#"c)
 
-        Dim DirZip As New DirectoryInfo("dizionari\")
-        Dim FileInCartZip() As FileInfo = DirZip.GetFiles()
+        Dim DirDizionari As New DirectoryInfo("dizionari\")
+        Dim FileDizionari() As FileInfo = DirDizionari.GetFiles()
         Dim I As Integer
-        Dim A() As String
-        For I = 0 To FileInCartZip.GetUpperBound(0)
-            ReDim Preserve A(I + 1)
-            A(I + 1) = FileInCartZip(I).Name
+        Dim Files() As String
+        For I = 0 To FileDizionari.GetUpperBound(0)
+            ReDim Preserve Files(I + 1)
+            Files(I + 1) = FileDizionari(I).Name
         Next
 
-        SortStrings(A)
-        For I = 0 To FileInCartZip.GetUpperBound(0)
-            DictionaryList.Items.Add(A(I + 1))
+        SortStrings(Files)
+        For I = 0 To FileDizionari.GetUpperBound(0)
+            DictionaryList.Items.Add(Files(I + 1))
             Dim X As Integer
             For X = 0 To preferiti.GetUpperBound(0)
-                If preferiti(X) = A(I + 1) Then
+                If preferiti(X) = Files(I + 1) Then
                     DictionaryList.SetItemChecked(DictionaryList.Items.Count - 1, True)
                 End If
             Next
@@ -42,7 +42,7 @@ Public Class Opzioni
         Next
     End Sub
 
-    Private Sub DictionaryList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DictionaryList.SelectedIndexChanged, DictionaryList.KeyUp, DictionaryList.MouseUp
+    Private Sub DictionaryList_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles DictionaryList.SelectedIndexChanged, DictionaryList.KeyUp, DictionaryList.MouseUp
         Dim I As Integer
         Dim Preferiti As String
         For I = 0 To DictionaryList.Items.Count - 1

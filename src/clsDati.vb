@@ -24,8 +24,6 @@ Public Class clsDati
         Try
             Cn = New Data.SQLite.SQLiteConnection(ConnString)
             Cn.Open()
-            Dim db As System.Data.DataSet
-            db = New Data.DataSet
             Dim da As New Data.SQLite.SQLiteDataAdapter(StringaSQL, Cn)
             Return da
         Catch ex As Exception
