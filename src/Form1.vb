@@ -78,7 +78,7 @@ Public Class Form1
             End If
 
 
-            If Versione <> str.Split("#")(0) = True And str.Split("#")(0).Length = 5 Then
+            If Versione <> str.Split("#")(0) And str.Split("#")(0).Length = 5 Then
                 UpdateLinkLabel.Text = "A New Version is available. Upgrade Now!"
                 UpdateLinkLabel.Tag = "http://www.lexicon-home.example"
             Else
@@ -168,7 +168,7 @@ Public Class Form1
                 Risultato(0) = Traduci.Traduci(SearchTextBox.Text)
                 Soundex = Traduci.Soundex(SearchTextBox.Text)
 
-                If Risultato(0) = "No words found." = False Then
+                If Risultato(0) <> "No words found." Then
                     Risultato = Risultato(0).Split(",")
                     Risultato(0) = "<a href='Result.htm?" & Risultato(0) & "'>" & Risultato(0) & "</a>"
                     For j As Integer = 1 To Risultato.GetUpperBound(0) Step 1
@@ -231,8 +231,7 @@ Public Class Form1
             Pagina = Pagina & "<br><font size=2><a href='http://www.lexicon-home.example' target='miosito'>Provided by Luca Bianchi</a></font></center><br><br>" & vbNewLine
 
             'Scrittura file e caricamento risultati nel form ResultBrowser (WebBrowser)
-            Dim t As New System.Text.UTF8Encoding
-            Dim w As New IO.StreamWriter("Result.htm", False, t)
+            Dim w As New IO.StreamWriter("Result.htm", False, New System.Text.UTF8Encoding)
             w.Write(Pagina)
             w.Close()
             ResultBrowser.Navigate("file://" + Application.StartupPath + "\Result.htm")
@@ -327,8 +326,7 @@ Public Class Form1
         Next
         Pagina = Pagina & "<a href='http://www.dict.org/bin/Dict?Form=Dict1&Query=" & SearchTextBox.Text & "&Strategy=*&Database=trans'>More Results (dict.org)</a><br><br><center><font size=2><a href='http://www.lexicon-home.example' target='miosito'>Provided by Luca Bianchi</a></font></center><br><br>"
 
-        Dim t As New System.Text.UTF8Encoding
-        Dim w As New IO.StreamWriter("Result.htm", False, t)
+        Dim w As New IO.StreamWriter("Result.htm", False, New System.Text.UTF8Encoding)
         w.Write(Pagina)
         w.Close()
         ResultBrowser.Navigate("file://" + Application.StartupPath + "\Result.htm")
@@ -338,7 +336,7 @@ Public Class Form1
         Dim Url As String = Convert.ToString(e.Url)
         If Url.IndexOf(Chr(1) + Chr(1)) <> -1 Then Url = Url.Split(Chr(1))(0)
 
-        If (Url.IndexOf("Result.htm%3F") <> -1 = True And Url.IndexOf("MultipleSoundex") = -1) Then
+        If (Url.IndexOf("Result.htm%3F") <> -1 And Url.IndexOf("MultipleSoundex") = -1) Then
 
             e.Cancel = True
             Url = Url.Replace("%20", " ")
@@ -347,16 +345,15 @@ Public Class Form1
             SearchTextBox.Text = Url
             AvviaTraduzione()
 
-        ElseIf (Url.IndexOf("dict.org") <> -1 = True) Then
+        ElseIf (Url.IndexOf("dict.org") <> -1) Then
             e.Cancel = True
-            Dim t As New System.Text.UTF8Encoding
-            Dim w As New IO.StreamWriter("Result.htm", True, t)
+            Dim w As New IO.StreamWriter("Result.htm", True, New System.Text.UTF8Encoding)
             w.Write(DictOrg(Url).Replace("/bin/Dict", "http://www.dict.org/bin/Dict"))
             w.Close()
             ResultBrowser.Navigate("file://" + Application.StartupPath + "\Result.htm" + "#fine")
             ResultBrowser.Refresh()
 
-        ElseIf (Url.IndexOf("MultipleSoundex") <> -1 = True) Then
+        ElseIf (Url.IndexOf("MultipleSoundex") <> -1) Then
             e.Cancel = True
             ResultBrowser.Stop()
             Call MultipleSoundex()

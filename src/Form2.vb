@@ -49,8 +49,8 @@ Public Class Form2
     End Sub
 
     Private Sub QuitMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles QuitMenuItem.Click
-        Dim Risposta As MsgBoxResult = MessageBox.Show("Really Quit?", "Quitting FreeTranslator", MessageBoxButtons.YesNo)
-        If Risposta = MsgBoxResult.Yes Then
+        Dim Risposta As DialogResult = MessageBox.Show("Really Quit?", "Quitting FreeTranslator", MessageBoxButtons.YesNo)
+        If Risposta = Windows.Forms.DialogResult.Yes Then
             MainWindow.Close()
             Me.Close()
         End If
