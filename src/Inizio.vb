@@ -48,7 +48,7 @@ Module Inizio
         strOne = strTwo
         strTwo = strTemp
         ' Always True, so any swap forces another pass.
-        Swap = True
+        swap = True
 
     End Function
 
